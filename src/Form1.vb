@@ -133,13 +133,14 @@ Public Class Form1
                     Else
                         On Error Resume Next
                         ' These names get no hash entry, so they are not among the allowed
-                        ' programs. The skip also leaves the progress bar unadvanced.
+                        ' programs. The skip still advances the progress bar.
                         If fic1.Name = "pagefile.sys" Or
                         fic1.Name = "hiberfil.sys" Or
                         fic1.Name = "swapfile.sys" Or
                         fic1.Name = "gpedit.msc" Or
                         fic1.Name = "secpol.msc" Or
                         fic1.Name = "mmc.exe" Then
+                            ProgressBar1.Value += 1
                             Continue For
                         End If
                         Dim md5 As System.Security.Cryptography.MD5 = System.Security.Cryptography.MD5.Create()
