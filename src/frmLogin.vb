@@ -6,11 +6,15 @@ Public Class frmLogin
     Private Sub frmLogin_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call GetEnv()
         If AppArgs.Contains("forceupdate") Then
+            ' Form1_Load runs the update; the main window then waits for the password like any start.
             Form1.Show()
-            Me.Hide()
+            Form1.Hide()
+            WindowState = FormWindowState.Normal
         End If
         Try
-            Pass = My.Computer.Registry.CurrentUser.OpenSubKey(PassKey, True).GetValue("Password")
+            Using key = My.Computer.Registry.CurrentUser.OpenSubKey(PassKey, True)
+                Pass = key.GetValue("Password")
+            End Using
         Catch ex As Exception
         End Try
         If Pass = "" Then
@@ -20,7 +24,9 @@ Public Class frmLogin
 
     Private Sub btn_Login_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Login.Click
         Try
-            Pass = My.Computer.Registry.CurrentUser.OpenSubKey(PassKey, True).GetValue("Password")
+            Using key = My.Computer.Registry.CurrentUser.OpenSubKey(PassKey, True)
+                Pass = key.GetValue("Password")
+            End Using
         Catch ex As Exception
         End Try
         If TXT_to_MD5(Me.txtPass.Text) <> Pass Then

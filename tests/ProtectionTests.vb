@@ -57,16 +57,31 @@ Public Class ProtectionTests
     End Sub
 
     <Fact>
-    Sub ForcedUpdateRunsGpupdate()
+    Sub ForcedUpdateRunsGpupdateAndTheMainWindowStillWaitsForThePassword()
+        StoredPassword = TXT_to_MD5("secret")
+        Registry.CurrentUser.OpenSubKey(PassKey).Flush()
         Dim start As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "iProtect.exe") & """ /forceupdate") With
             {.UseShellExecute = False, .RedirectStandardOutput = True}
         Using program As Process = Process.Start(start)
-            ' The program then waits on its message boxes; the test ends it instead of answering.
             Dim said = Threading.Tasks.Task.Run(Function() program.StandardOutput.ReadLine())
-            Dim answered As Boolean = said.Wait(60000)
-            program.Kill()
-            Assert.True(answered, "gpupdate was not run")
-            Assert.Equal("gpupdate.exe /Target:Computer /Force: policy update asked for", said.Result)
+            Try
+                Assert.True(said.Wait(60000), "gpupdate was not run")
+                Assert.Equal("gpupdate.exe /Target:Computer /Force: policy update asked for", said.Result)
+                ' OK to the success box, then No to the restart (Tab moves from Yes to No).
+                XDoTool("search --sync --onlyvisible --name ^OK$ key --window %1 Return")
+                XDoTool("search --sync --onlyvisible --name ^No$ key --window %1 Tab Return")
+                Assert.True(XDoTool("search --sync --onlyvisible --name ""^Enter password:$"""), "no login shown")
+                Assert.False(XDoTool("search --onlyvisible --name ""Free for Personal Use"""), "the main window is open without the password")
+            Finally
+                program.Kill()
+            End Try
         End Using
     End Sub
+
+    ''' <summary>Runs xdotool on the windows of the display; True if it succeeds within a minute.</summary>
+    Private Shared Function XDoTool(arguments As String) As Boolean
+        Using tool As Process = Process.Start(New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardError = True})
+            Return tool.WaitForExit(60000) AndAlso tool.ExitCode = 0
+        End Using
+    End Function
 End Class

@@ -49,6 +49,8 @@ Module Ui
                 For Each window As Form In Application.OpenForms
                     window.Hide()
                 Next
+                ' Lets the hides reach the display, where another program's windows are looked for.
+                Application.DoEvents()
             End Sub) With {.IsBackground = True}
         thread.SetApartmentState(ApartmentState.STA)
         thread.Start()
