@@ -157,6 +157,11 @@ Public Class Form1
                         Dim SHA256_hash As Byte() = SHA256.ComputeHash(stm)
                         Dim SHA256_str As String = GetStringFromHash(SHA256_hash)
                         stm.Close()
+                        ' A file that cannot be read (in use, access denied) gets no hash entry.
+                        If Err.Number <> 0 Then
+                            ProgressBar1.Value += 1
+                            Continue For
+                        End If
                         Dim ItemData As String = fic1.FullName
                         ' A fresh GUID per file keeps every rule key distinct, even when two files
                         ' have the same hash.
@@ -208,7 +213,8 @@ Public Class Form1
         Next
 
         ' The closing entries must follow every hash record, so this runs only after all drives
-        ' are done.
+        ' are done. Errors from here on are not skipped.
+        On Error GoTo 0
         Write_The_End_And_Close()
 
         TSSlbl1.Text = "Idle"
