@@ -8,7 +8,7 @@ Imports System.IO
 
 Module Publics
 
-    Public NEWLINE As String = Chr(10)
+    Public NEWLINE As String = vbLf
     Public PassKey As String = "Software\garraLor\iProtect"
     Public Registry_dot_TXT As String
     Public Registry_dot_POL As String
@@ -59,10 +59,10 @@ Module Publics
         Return result.ToString()
     End Function
 
-    Public Function TXT_to_MD5(retVal As String) As String
+    Public Function TXT_to_MD5(text As String) As String
 
         Using crypt = System.Security.Cryptography.MD5.Create()
-            TXT_to_MD5 = BitConverter.ToString(crypt.ComputeHash(Encoding.Default.GetBytes(retVal))).Replace("-", String.Empty)
+            TXT_to_MD5 = BitConverter.ToString(crypt.ComputeHash(Encoding.Default.GetBytes(text))).Replace("-", String.Empty)
         End Using
     End Function
 

@@ -14,7 +14,7 @@ Public Class frmCreatePass
     End Sub
 
     Private Sub txtPass_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPass.KeyPress, txtConfirm.KeyPress
-        If e.KeyChar = Microsoft.VisualBasic.ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.btn_Save.PerformClick()
         End If
     End Sub

@@ -39,13 +39,13 @@ Public Class frmLogin
     End Sub
 
     Private Sub txtPass_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPass.KeyPress
-        If e.KeyChar = Microsoft.VisualBasic.ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.btn_Login.PerformClick()
         End If
     End Sub
 
     Private Sub txtConfirm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        If e.KeyChar = Microsoft.VisualBasic.ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Me.btn_Login.PerformClick()
         End If
     End Sub
