@@ -23,8 +23,7 @@ Public Class Form1
 
         Dim RegPolLen As Long
         If My.Computer.FileSystem.FileExists(Registry_dot_POL) Then
-            Dim dFI As New FileInfo(Registry_dot_POL)
-            RegPolLen = dFI.Length
+            RegPolLen = New FileInfo(Registry_dot_POL).Length
         End If
 
         ' A missing policy file leaves the length at 0, so only a file over 10000 bytes shows the
@@ -47,16 +46,14 @@ Public Class Form1
             ' status text paint.
             Enabled = False
             Application.DoEvents()
-            Dim gpup As String = "gpupdate.exe /Target:Computer /Force"
-            Shell(gpup, vbHide, True)
+            Shell("gpupdate.exe /Target:Computer /Force", vbHide, True)
             Enabled = True
             Dim dr0 As DialogResult
 
             MessageBox.Show("Protection applied successfully.")
             dr0 = MessageBox.Show("The application needs to restart your computer, Restart now?", "iProtect", MessageBoxButtons.YesNo)
             If dr0 = DialogResult.Yes Then
-                Dim shdwn As String = "ShutDown /r /t 00"
-                Shell(shdwn, vbHide, True)
+                Shell("ShutDown /r /t 00", vbHide, True)
 
             End If
         End If
@@ -85,10 +82,7 @@ Public Class Form1
                 TSSlbl1.Text = "Calculating files on drive " & drive.ToString & " ..."
                 Application.DoEvents()
                 Dim find As New FileSearch
-                Dim root As String = drive.ToString
-                Dim filter As String = "*.*"
-                Dim info As New IO.DirectoryInfo(root)
-                find.Search(info, filter, Nothing)
+                find.Search(New IO.DirectoryInfo(drive.ToString), "*.*", Nothing)
                 ' The maximum counts every file found, not just executable types. That is why both
                 ' branches advance the bar.
                 ProgressBar1.Maximum = find.Files.Count
@@ -162,25 +156,22 @@ Public Class Form1
                             ProgressBar1.Value += 1
                             Continue For
                         End If
-                        Dim ItemData As String = fic1.FullName
                         ' A fresh GUID per file keeps every rule key distinct, even when two files
                         ' have the same hash.
                         Dim CLSID As String = "{" & Guid.NewGuid.ToString & "}"
-                        Dim dt As Date = fic1.LastWriteTime
-                        Dim v1_LastModified As Long = dt.Ticks
-                        Dim v2_Description As String = "SZ:" & ItemData
+                        Dim v1_LastModified As Long = fic1.LastWriteTime.Ticks
+                        Dim v2_Description As String = "SZ:" & fic1.FullName
                         Dim v3_FriendlyName As String = fic1.Name
                         Dim v4_SaferFlags As String = "0"
                         Dim v5_ItemSize As String = fic1.Length
                         Dim v6_ItemData As String
-                        Dim b6_Str As String = md5_str
                         v6_ItemData = ""
                         Dim i6 As Integer
                         ' The hash string becomes comma-separated byte pairs for the BINARY:
                         ' value. For example, "A1B2C3" becomes "A1,B2,C3," and then "a1,b2,c3"
                         ' once the trailing comma is cut and the text lowered.
-                        For i6 = 1 To b6_Str.Length Step 2
-                            v6_ItemData = v6_ItemData & Mid(b6_Str, i6, 2) & ","
+                        For i6 = 1 To md5_str.Length Step 2
+                            v6_ItemData = v6_ItemData & Mid(md5_str, i6, 2) & ","
                         Next
                         v6_ItemData = LCase(Microsoft.VisualBasic.Left(v6_ItemData, v6_ItemData.Length - 1))
 
@@ -188,11 +179,10 @@ Public Class Form1
                         ' the SHA256 bytes.
                         Dim v7_HashAlg As String = "32771"
                         Dim v8_SHA256 As String
-                        Dim b7_Str As String = SHA256_str
                         v8_SHA256 = ""
                         Dim i7 As Integer
-                        For i7 = 1 To b7_Str.Length Step 2
-                            v8_SHA256 = v8_SHA256 & Mid(b7_Str, i7, 2) & ","
+                        For i7 = 1 To SHA256_str.Length Step 2
+                            v8_SHA256 = v8_SHA256 & Mid(SHA256_str, i7, 2) & ","
                         Next
                         v8_SHA256 = LCase(Microsoft.VisualBasic.Left(v8_SHA256, v8_SHA256.Length - 1))
 
@@ -449,12 +439,10 @@ Public Class Form1
     ''' </summary>
     Private Sub CreateGU()
         Dim binary As System.IO.BinaryWriter
-        Dim arrbytes As Byte()
         Dim inpath As String = IO.Path.Combine(TmpDir, "gu.exe")
-        arrbytes = My.Resources.gu
         Dim fs As New System.IO.FileStream(inpath, System.IO.FileMode.OpenOrCreate)
         binary = New System.IO.BinaryWriter(fs)
-        binary.Write(arrbytes)
+        binary.Write(My.Resources.gu)
         binary.Close()
         fs.Close()
     End Sub
